@@ -102,10 +102,10 @@ Public Class Form1
             key = Mid(batch, A, 1)
 
             qso = qso & key
-            ' The gap is seven dits, and the previous character already left three dits of
-            ' silence, so a space yields ten dits between words. A space is not in the table below
-            ' and makes no beep.
-            If key = " " Then Threading.Thread.Sleep(dit * 7)
+            ' The gap between words is seven dits, and the previous character already left three
+            ' dits of silence, so a space adds four. A space is not in the table below and makes
+            ' no beep.
+            If key = " " Then Threading.Thread.Sleep(dit * 4)
             ' k is set to 1 by the Cancel button on the UI thread. Forcing A to batchLength ends
             ' the loop, but the character just read still plays before the loop stops.
             If k = 1 Then
