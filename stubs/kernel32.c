@@ -1,5 +1,5 @@
 /* Stand-in for the Beep function of Windows' kernel32, which Form1 declares: there is no PC
-   speaker here. Build it as libkernel32.so beside the program (see README.md). Like the real
+   speaker here. Built as stubs/libkernel32.so, found through LD_LIBRARY_PATH (README.md). Like the real
    call it blocks for the tone's length; each tone is reported as one line "frequency length-ms"
    on standard error, or appended to the file that BEEP_LOG names. */
 #include <stdio.h>
