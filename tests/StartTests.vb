@@ -13,7 +13,9 @@ Public Class StartTests
             If Not exited Then program.Kill()
             program.WaitForExit()
             Assert.False(exited, "the program ended: " & errors.Result)
-            Assert.Equal("", errors.Result)
+            ' Mono's X11Keyboard reads the pointer that XSetLocaleModifiers returns as a Boolean, so now
+            ' and then it takes a good pointer for False and prints this line; the program runs on.
+            Assert.Equal("", errors.Result.Replace("Could not set X locale modifiers" & vbLf, ""))
         End Using
     End Sub
 
