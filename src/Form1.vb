@@ -8,7 +8,7 @@ Public Class Form1
     Dim dit As Integer
     Dim i As Integer
     Dim dah As Integer
-    Dim k As Integer
+    Dim cancelFlag As Integer
     Dim freq As Integer
     Dim key As String
     Dim batch As String
@@ -56,7 +56,7 @@ Public Class Form1
         Else
             ' Clear any earlier cancel request; otherwise a new run would stop after its first
             ' character.
-            k = 0
+            cancelFlag = 0
             ' Pitch and speed are read once here, so dit is 1200 / wpm ms, truncated to Integer
             ' after banker's rounding. For example, 20 wpm gives dit 60 and dah 180, and 7 wpm
             ' gives 171.43, which becomes 171. Over the 5 to 40 range, dit runs from 240 ms down
@@ -106,9 +106,9 @@ Public Class Form1
             ' dits of silence, so a space adds four. A space is not in the table below and makes
             ' no beep.
             If key = " " Then Threading.Thread.Sleep(dit * 4)
-            ' k is set to 1 by the Cancel button on the UI thread. Forcing A to batchLength ends
-            ' the loop, but the character just read still plays before the loop stops.
-            If k = 1 Then
+            ' cancelFlag is set to 1 by the Cancel button on the UI thread. Forcing A to batchLength
+            ' ends the loop, but the character just read still plays before the loop stops.
+            If cancelFlag = 1 Then
                 A = batchLength
                 Me.BackgroundWorker1.CancelAsync()
             End If
@@ -601,16 +601,16 @@ Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' Besides CancelAsync, the flag k is what the send loop reads to stop.
+    ''' Besides CancelAsync, cancelFlag is what the send loop reads to stop.
     ''' </summary>
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Me.BackgroundWorker1.CancelAsync()
         Button2.Visible = False
         ProgressBar1.Enabled = False
         ProgressBar1.Visible = False
-        ' This only takes effect when the loop next checks k, after the current character finishes
-        ' playing.
-        k = 1
+        ' This only takes effect when the loop next checks cancelFlag, after the current character
+        ' finishes playing.
+        cancelFlag = 1
     End Sub
 
 End Class
